@@ -40,6 +40,7 @@ Module GeneralModule
                 fChildForm.Show()
                 fChildForm.Visible = True
                 fChildForm.Focus()
+                fChildForm.Activate()
                 Exit Sub
             End If
         Next fChildForm
