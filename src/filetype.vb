@@ -121,10 +121,10 @@ Public Class filetype
                 ddlloc.DataSource = Nothing
                 chkcomplete.Checked = False
                 table = New DataTable
-                gv1.DataSource = table
                 table.Columns.Add("Filename", GetType(String))
-                ' Columns(0) only exists because the column was added to the table after it was
-                ' bound at 382, so these two lines must stay in this order.
+                ' Columns(0) only exists once the table is bound with its column, so the column
+                ' is added before binding.
+                gv1.DataSource = table
                 gv1.Columns(0).Width = 250
             Else
                 Exit Sub
