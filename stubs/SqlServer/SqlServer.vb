@@ -260,8 +260,11 @@ Public Class Server
                         If parameters.ContainsKey(name) Then command.Parameters.AddWithValue(name, parameters(name))
                     Next
                     Using reader As SqliteDataReader = command.ExecuteReader()
+                        ' SQLite names a column as it was declared, SQL Server as the select list spells it.
+                        Dim list As String = Regex.Match(sql, "^\s*select\b(.*?)\bfrom\b", RegexOptions.IgnoreCase Or RegexOptions.Singleline).Groups(1).Value
                         For i As Integer = 0 To reader.FieldCount - 1
-                            columns.Add(reader.GetName(i))
+                            Dim spelled As Match = Regex.Match(list, "\b" & Regex.Escape(reader.GetName(i)) & "\b", RegexOptions.IgnoreCase)
+                            columns.Add(If(spelled.Success, spelled.Value, reader.GetName(i)))
                         Next
                         While reader.Read()
                             Dim row(reader.FieldCount - 1) As Object
