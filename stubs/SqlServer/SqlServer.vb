@@ -84,7 +84,6 @@ Public Class Server
                             Dim headers As Integer = BitConverter.ToInt32(message, 0)
                             Execute(Encoding.Unicode.GetString(message, headers, message.Length - headers), New Dictionary(Of String, Object), reply, False)
                         Case &H3 : Rpc(message, reply)
-                        Case &H6 : reply.Done(&HFD, &H20, 0)
                         Case Else : Exit Do
                     End Select
                     Send(stream, reply.ToArray())
@@ -181,13 +180,7 @@ Public Class Server
     Private Sub Rpc(message As Byte(), reply As Tokens)
         Dim reader As New IO.BinaryReader(New IO.MemoryStream(message))
         reader.ReadBytes(reader.ReadInt32() - 4)
-        Dim procedure As UShort = reader.ReadUInt16()
-        If procedure = &HFFFF Then
-            procedure = reader.ReadUInt16()
-        Else
-            reader.ReadBytes(procedure * 2)
-            procedure = 0
-        End If
+        Dim procedure As Integer = If(reader.ReadUInt16() = &HFFFF, reader.ReadUInt16(), 0)
         reader.ReadUInt16()
         Dim values As New List(Of Object)
         Dim parameters As New Dictionary(Of String, Object)
@@ -210,36 +203,22 @@ Public Class Server
     Private Shared Function ReadValue(reader As IO.BinaryReader) As Object
         Dim type As Byte = reader.ReadByte()
         Select Case type
-            Case &H26, &H6D, &H68
+            Case &H26
                 reader.ReadByte()
                 Dim length As Byte = reader.ReadByte()
                 If length = 0 Then Return DBNull.Value
                 Dim data As Byte() = reader.ReadBytes(length)
-                If type = &H6D Then Return If(length = 4, CDbl(BitConverter.ToSingle(data, 0)), BitConverter.ToDouble(data, 0))
-                If type = &H68 Then Return data(0) <> 0
                 Select Case length
                     Case 1 : Return CInt(data(0))
                     Case 2 : Return CInt(BitConverter.ToInt16(data, 0))
                     Case 4 : Return BitConverter.ToInt32(data, 0)
                     Case Else : Return BitConverter.ToInt64(data, 0)
                 End Select
-            Case &HE7, &HA7, &HEF, &HAF
-                Dim maximum As UShort = reader.ReadUInt16()
-                reader.ReadBytes(5)
-                Dim text As Encoding = If(type = &HE7 OrElse type = &HEF, Encoding.Unicode, Encoding.GetEncoding(1252))
-                If maximum = &HFFFF Then
-                    If reader.ReadUInt64() = UInt64.MaxValue Then Return DBNull.Value
-                    Dim data As New IO.MemoryStream
-                    Do
-                        Dim chunk As Integer = reader.ReadInt32()
-                        If chunk = 0 Then Exit Do
-                        data.Write(reader.ReadBytes(chunk), 0, chunk)
-                    Loop
-                    Return text.GetString(data.ToArray())
-                End If
+            Case &HE7
+                reader.ReadBytes(2 + 5)
                 Dim length As UShort = reader.ReadUInt16()
                 If length = &HFFFF Then Return DBNull.Value
-                Return text.GetString(reader.ReadBytes(length))
+                Return Encoding.Unicode.GetString(reader.ReadBytes(length))
             Case Else
                 Throw New NotSupportedException("Parameter type 0x" & type.ToString("X2") & " is not served.")
         End Select
@@ -340,16 +319,15 @@ Public Class Tokens
     End Sub
 
     ''' <summary>
-    ''' COLMETADATA and a ROW each. A column of whole numbers goes as INTN 8, of other numbers as
-    ''' FLTN 8, anything else as NVARCHAR, dates as text.
+    ''' COLMETADATA and a ROW each. A column of whole numbers goes as INTN 8, anything else as
+    ''' NVARCHAR, dates as text.
     ''' </summary>
     Public Sub Rows(columns As List(Of String), rows As List(Of Object()))
         Dim types(columns.Count - 1) As Byte
         For i As Integer = 0 To columns.Count - 1
             Dim column As Integer = i
             Dim values As List(Of Object) = rows.Select(Function(row) row(column)).Where(Function(v) Not IsDBNull(v)).ToList()
-            types(i) = If(values.Count > 0 AndAlso values.All(Function(v) TypeOf v Is Long OrElse TypeOf v Is Integer), CByte(&H26),
-                        If(values.Count > 0 AndAlso values.All(Function(v) TypeOf v Is Double OrElse TypeOf v Is Long OrElse TypeOf v Is Integer), CByte(&H6D), CByte(&HE7)))
+            types(i) = If(values.Count > 0 AndAlso values.All(Function(v) TypeOf v Is Long OrElse TypeOf v Is Integer), CByte(&H26), CByte(&HE7))
         Next
         Write(CByte(&H81))
         Write(CUShort(columns.Count))
@@ -373,9 +351,6 @@ Public Class Tokens
                 ElseIf types(i) = &H26 Then
                     Write(CByte(8))
                     Write(Convert.ToInt64(row(i)))
-                ElseIf types(i) = &H6D Then
-                    Write(CByte(8))
-                    Write(Convert.ToDouble(row(i)))
                 Else
                     Dim value As String = If(TypeOf row(i) Is Date, CDate(row(i)).ToString("yyyy-MM-dd HH:mm:ss.fff"), Convert.ToString(row(i), Globalization.CultureInfo.InvariantCulture))
                     Dim text As Byte() = Encoding.Unicode.GetBytes(value)
