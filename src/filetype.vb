@@ -122,10 +122,9 @@ Public Class filetype
                 chkcomplete.Checked = False
                 table = New DataTable
                 table.Columns.Add("Filename", GetType(String))
-                ' Columns(0) only exists once the table is bound with its column, so the column
-                ' is added before binding.
-                gv1.DataSource = table
-                gv1.Columns(0).Width = 250
+                ' The grid is left unbound with the new table ready; the next scan binds it and
+                ' sets its column.
+                gv1.DataSource = Nothing
             Else
                 Exit Sub
             End If

@@ -75,6 +75,12 @@ Public Class FiletypeTests
                 Assert.Equal("", screen.txtbatch.Text & screen.txtfilecount.Text & screen.ddlloc.Text)
                 Assert.Empty(Shown(screen.gv1, "Filename"))
                 Assert.False(screen.btnsave.Enabled)
+
+                Execute("insert into box_location_lookup (box_barcode, location_barcode) values ('BOX2', 'RACK-T2')")
+                Type(screen.txtbatch, "BOX2")
+                Type(screen.txtfile, "T8")
+                Assert.Equal({"T8"}, Shown(screen.gv1, "Filename"))
+                Assert.Equal("1", screen.txtfilecount.Text)
             End Sub)
     End Sub
 
