@@ -168,6 +168,7 @@ Public Class Filein_DataEntry
                     ' gv2 is rebound only when missing files exist; otherwise it keeps whatever it
                     ' showed before.
                     If dt2.Rows.Count > 0 Then
+                        gv2.DataSource = Nothing
                         gv2.AutoGenerateColumns = False
                         gv2.ColumnCount = 2
                         gv2.Columns(0).Name = "Filename"
