@@ -3,8 +3,8 @@ Imports System.IO
 Imports Excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>
-''' Scans are held in table, which is bound to gv1. Missing_table is filled only during submit and
-''' is rebuilt afterwards.
+''' Scans are held in table, which is bound to gv1. Missing_table is emptied and filled during
+''' submit and is rebuilt afterwards.
 ''' </summary>
 Public Class Datacapture
     Dim table As New DataTable
@@ -115,10 +115,15 @@ Public Class Datacapture
                 If msg = vbYes Then
                     'calculate missing files'
                     strsql = ""
-                    ' The sort is on a String column, so it is text order: "100" comes before
-                    ' "99", and the gap pass sees them in that order.
-                    gv1.Sort(gv1.Columns.Item(0), ComponentModel.ListSortDirection.Ascending)
+                    ' Numbers of a submit that failed part-way must not carry over to this one.
+                    Missing_table.Rows.Clear()
+                    ' The grid shows the scans ordered by the number their digits make, so "99"
+                    ' comes before "100", and the gap pass sees them in that order.
+                    gv1.DataSource = table.Select().OrderBy(Function(r) CDbl(New String((From c As Char In r("filename").ToString Where Char.IsDigit(c)).ToArray))).CopyToDataTable()
                     Dim fileend As String = ""
+                    ' Only the digits of the range and of each barcode count, as on each scan.
+                    Dim numericString_start As String = New String( _
+                    (From c As Char In txtfilestart.Text Where Char.IsDigit(c)).ToArray)
                     ' The last grid row is the new-row placeholder, because AllowUserToAddRows is
                     ' left at its default. Count - 2 is therefore the last scanned file, and the
                     ' insert loop and the tail check use the same bound.
@@ -126,18 +131,16 @@ Public Class Datacapture
                         Dim str1 As String = gv1.Rows.Item(K).Cells("filename").Value.ToString
                         Dim numericString1 As String = New String( _
                         (From c As Char In str1 Where Char.IsDigit(c)).ToArray)
-                        Dim filstart1 As String = txtfilestart.Text
+                        Dim filstart1 As String = numericString_start
                         ' Start 100 with first scan 104 adds 100 here, then the loop runs s = 100
                         ' To 102 and adds 101, 102 and 103. Adding 1 to a String turns it into a
-                        ' number, so leading zeros are dropped ("0100" + 1 gives 101). CDbl on a
-                        ' barcode with non-digit characters throws, and the Catch below shows the
-                        ' message.
+                        ' number, so leading zeros are dropped ("0100" + 1 gives 101).
                         If K = 0 Then
-                            If txtfilestart.Text <> numericString1 Then
+                            If numericString_start <> numericString1 Then
                                 Missing_table.Rows.Add(txtfilestart.Text, ddlloc.Text, txtbatch.Text)
                                 Dim last_file As String = ""
-                                last_file = gv1.Rows.Item(K).Cells("filename").Value.ToString
-                                For s As Double = CDbl(txtfilestart.Text) To CDbl(last_file) - 2
+                                last_file = numericString1
+                                For s As Double = CDbl(numericString_start) To CDbl(last_file) - 2
                                     filstart1 = filstart1 + 1
                                     Missing_table.Rows.Add(filstart1, ddlloc.Text, txtbatch.Text)
                                 Next
@@ -146,12 +149,14 @@ Public Class Datacapture
                             ' Previous 104 with current 107 adds 105 here and 106 in the loop (s =
                             ' 105 To 105). A repeated barcode also lands here, since 104 is not
                             ' 104 + 1.
-                            filstart1 = gv1.Rows.Item(K - 1).Cells("filename").Value.ToString + 1
-                            If gv1.Rows.Item(K).Cells("filename").Value.ToString <> gv1.Rows.Item(K - 1).Cells("filename").Value.ToString + 1 Then
-                                Missing_table.Rows.Add(gv1.Rows.Item(K - 1).Cells("filename").Value.ToString + 1, ddlloc.Text, txtbatch.Text)
+                            Dim numericString_prev As String = New String( _
+                            (From c As Char In gv1.Rows.Item(K - 1).Cells("filename").Value.ToString Where Char.IsDigit(c)).ToArray)
+                            filstart1 = numericString_prev + 1
+                            If numericString1 <> numericString_prev + 1 Then
+                                Missing_table.Rows.Add(numericString_prev + 1, ddlloc.Text, txtbatch.Text)
                                 Dim last_file As String = ""
-                                last_file = gv1.Rows.Item(K).Cells("filename").Value.ToString
-                                For s As Double = gv1.Rows.Item(K - 1).Cells("filename").Value.ToString + 1 To CDbl(last_file) - 2
+                                last_file = numericString1
+                                For s As Double = numericString_prev + 1 To CDbl(last_file) - 2
                                     filstart1 = filstart1 + 1
                                     Missing_table.Rows.Add(filstart1, ddlloc.Text, txtbatch.Text)
                                 Next
@@ -162,12 +167,16 @@ Public Class Datacapture
 
                         ' Last scan 107 with end 110 adds 108 here and 109 and 110 in the loop, so
                         ' the end value counts as missing when it was not scanned.
-                        Dim fileend1 As String = gv1.Rows.Item(gv1.Rows.Count - 2).Cells("filename").Value.ToString + 1
-                        If CDbl(txtfileend.Text) <> CDbl(gv1.Rows.Item(gv1.Rows.Count - 2).Cells("filename").Value.ToString) Then
-                            Missing_table.Rows.Add(gv1.Rows.Item(gv1.Rows.Count - 2).Cells("filename").Value.ToString + 1, ddlloc.Text, txtbatch.Text)
+                        Dim numericString_last As String = New String( _
+                        (From c As Char In gv1.Rows.Item(gv1.Rows.Count - 2).Cells("filename").Value.ToString Where Char.IsDigit(c)).ToArray)
+                        Dim numericString_end As String = New String( _
+                        (From c As Char In txtfileend.Text Where Char.IsDigit(c)).ToArray)
+                        Dim fileend1 As String = numericString_last + 1
+                        If CDbl(numericString_end) <> CDbl(numericString_last) Then
+                            Missing_table.Rows.Add(numericString_last + 1, ddlloc.Text, txtbatch.Text)
                             Dim last_file1 As String = ""
-                            last_file1 = gv1.Rows.Item(gv1.Rows.Count - 2).Cells("filename").Value.ToString + 1
-                            For s As Double = gv1.Rows.Item(gv1.Rows.Count - 2).Cells("filename").Value.ToString + 1 To CDbl(txtfileend.Text) - 1
+                            last_file1 = numericString_last + 1
+                            For s As Double = numericString_last + 1 To CDbl(numericString_end) - 1
                                 fileend1 = fileend1 + 1
                                 Missing_table.Rows.Add(fileend1, ddlloc.Text, txtbatch.Text)
                             Next
@@ -342,11 +351,11 @@ Public Class Datacapture
                         gv1.Sort(gv1.Columns.Item(0), ComponentModel.ListSortDirection.Ascending)
                     End If
                     If table.Rows.Count > 0 Then
-                        ' The input is trimmed here but stored untrimmed. On Yes the duplicate is
-                        ' stored and the handler returns early, skipping the series check and the
-                        ' column setup below.
+                        ' Both sides are trimmed here, though the input is stored untrimmed. On Yes
+                        ' the duplicate is stored and the handler returns early, skipping the
+                        ' series check and the column setup below.
                         For i As Integer = 0 To table.Rows.Count - 1
-                            If txtfile.Text.Trim = table.Rows(i)("filename") Then
+                            If txtfile.Text.Trim = table.Rows(i)("filename").ToString.Trim Then
                                 Dim msg1 As Integer = MsgBox("Duplicate Barcode. Do you want to continue?", vbYesNo, "ErrMsg")
                                 If msg1 = vbYes Then
                                     table.Rows.Add(txtfile.Text)
@@ -418,7 +427,7 @@ Public Class Datacapture
     Private Sub btnrefresh_Click(sender As Object, e As EventArgs) Handles btnrefresh.Click
         If gv1.Rows.Count > 0 Then
             table = New DataTable
-            table.Columns.Add("filename")
+            table.Columns.Add("Filename")
             gv1.DataSource = Nothing
         End If
     End Sub
@@ -456,7 +465,7 @@ Public Class Datacapture
     End Sub
     Private Sub ExportToExcel(ByVal dtTemp As DataTable, ByVal filepath As String)
         'Checks whether the file exists'
-        Dim filePaths As String = filepath
+        Dim filePaths As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), filepath & ".xlsx")
         If File.Exists(filePaths) Then
             'If file found'
             If MessageBox.Show("Do you want to replace from the existing file?", "Export to Excel", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
@@ -479,36 +488,39 @@ Public Class Datacapture
         sheet = CType(book.ActiveSheet, Excel.Worksheet)
         ' now creating columns'
 
-        With dtTemp
-            ' Row 1 holds the column names and data starts at row 2, so three scans fill A1
-            ' "Filename" and A2 to A4, in scan order with duplicates.
-            Dim Colu As Int32 = 0
-            Dim rowe As Integer = 0
-            For Each dc As DataColumn In .Columns
-                Colu = Colu + 1
-                sheet.Cells(1, Colu) = dc.ColumnName
-            Next
-            For Each dr As DataRow In .Rows
-                rowe = rowe + 1
-                Colu = 0
+        Try
+            With dtTemp
+                ' Row 1 holds the column names and data starts at row 2, so three scans fill A1
+                ' "Filename" and A2 to A4, in scan order with duplicates.
+                Dim Colu As Int32 = 0
+                Dim rowe As Integer = 0
                 For Each dc As DataColumn In .Columns
                     Colu = Colu + 1
-                    sheet.Cells(rowe + 1, Colu) = dr(dc.ColumnName)
+                    sheet.Cells(1, Colu) = dc.ColumnName
                 Next
-            Next
-        End With
+                For Each dr As DataRow In .Rows
+                    rowe = rowe + 1
+                    Colu = 0
+                    For Each dc As DataColumn In .Columns
+                        Colu = Colu + 1
+                        sheet.Cells(rowe + 1, Colu) = dr(dc.ColumnName)
+                    Next
+                Next
+            End With
 
-        sheet.Columns.AutoFit()
-        book.SaveAs(filePaths)
-        ReleaseObject(sheet)
-        ' Close and Quit come before each release, since calling into a released wrapper throws.
-        ' Close(False) loses nothing because the book was saved just above.
-        book.Close(False)
-        ReleaseObject(book)
-        app.Quit()
-        ReleaseObject(app)
-        ' Finalises wrappers that were not released explicitly, such as the Workbooks collection.
-        GC.Collect()
+            sheet.Columns.AutoFit()
+            book.SaveAs(filePaths)
+        Finally
+            ReleaseObject(sheet)
+            ' Close and Quit come before each release, since calling into a released wrapper throws.
+            ' Close(False) closes without a prompt, whether or not the save above got through.
+            book.Close(False)
+            ReleaseObject(book)
+            app.Quit()
+            ReleaseObject(app)
+            ' Finalises wrappers that were not released explicitly, such as the Workbooks collection.
+            GC.Collect()
+        End Try
         MessageBox.Show("File Export Successfully to the Documents(My Documents) Folder!")
     End Sub
 
@@ -560,8 +572,8 @@ Public Class Datacapture
         'validation for End range textbox during click of enter button'
         If e.KeyCode = Keys.Enter Then
             ' Focus moves to the barcode box first, and on a bad range the Focus call below takes
-            ' it back. There is no Try here, so a blank or digit-free range makes CDbl throw out
-            ' of the handler.
+            ' it back. A blank or digit-free range makes CDbl throw, and the Catch shows the
+            ' message.
             txtfile.Focus()
             Dim barcode_start As String
             Dim numericString_end As String
@@ -576,13 +588,17 @@ Public Class Datacapture
             filecheck = txtfile.Text
             numericString_filecheck = New String( _
             (From c As Char In filecheck Where Char.IsDigit(c)).ToArray)
-            If CDbl(numericString_end) < CDbl(numericString_start) Then
-                MsgBox("The EndBarcode Range is less than the Start range.", , "ErrMsg")
-                txtfileend.Focus()
-                Exit Sub
-            Else
+            Try
+                If CDbl(numericString_end) < CDbl(numericString_start) Then
+                    MsgBox("The EndBarcode Range is less than the Start range.", , "ErrMsg")
+                    txtfileend.Focus()
+                    Exit Sub
+                Else
 
-            End If
+                End If
+            Catch ex As Exception
+                MsgBox(ex.Message, , "ErrMsg")
+            End Try
         Else
 
         End If

@@ -90,9 +90,9 @@ Public Class Filein_DataEntry
                     IsFinished = MsgBox("File Count Not Matching.Do you want to continue with the Relocation?", vbYesNo, "ErrMsg")
                 End If
                 If IsFinished = vbYes Then
-                    ' The update has no status condition, so every row of the batch is marked, not
-                    ' only the status-1 rows checked above.
-                    strsql = "update  FileCapture set status='5', Relocatedon=getdate(),relocatedby=@relocatedby,Relocationcomments=@comments where Batchname=@batchname"
+                    ' Only the status-1 rows checked above are marked; a file that is out keeps its
+                    ' status.
+                    strsql = "update  FileCapture set status='5', Relocatedon=getdate(),relocatedby=@relocatedby,Relocationcomments=@comments where Batchname=@batchname and status=1"
                     setconnection()
                     Command = New SqlClient.SqlCommand(strsql, connection)
                     Command.Parameters.AddWithValue("@relocatedby", CStr(userid))
@@ -108,7 +108,7 @@ Public Class Filein_DataEntry
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, , "ErrMsg")
         End Try
     End Sub
 
@@ -124,11 +124,12 @@ Public Class Filein_DataEntry
                 Dim dt As New DataTable
                 adp.Fill(dt)
                 If connection.State = ConnectionState.Open Then connection.Close()
-                ' Clearing the columns and the binding first stops the previous batch's rows
-                ' staying visible when the new batch returns no rows.
+                ' Clearing the columns and the bindings first stops the previous batch's rows and
+                ' missing files staying visible when the new batch returns none.
                 gv1.Columns.Clear()
                 gv1.Rows.Clear()
                 gv1.DataSource = Nothing
+                gv2.DataSource = Nothing
                 If dt.Rows.Count > 0 Then
                     gv1.AutoGenerateColumns = False
                     ' With AutoGenerateColumns off, only these three columns show, and each
@@ -165,10 +166,8 @@ Public Class Filein_DataEntry
                     adp.Fill(dt2)
                     If connection.State = ConnectionState.Open Then connection.Close()
 
-                    ' gv2 is rebound only when missing files exist; otherwise it keeps whatever it
-                    ' showed before.
+                    ' gv2 is rebound only when missing files exist; otherwise it stays empty.
                     If dt2.Rows.Count > 0 Then
-                        gv2.DataSource = Nothing
                         gv2.AutoGenerateColumns = False
                         gv2.ColumnCount = 2
                         gv2.Columns(0).Name = "Filename"
@@ -188,7 +187,7 @@ Public Class Filein_DataEntry
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, , "ErrMsg")
         End Try
     End Sub
 

@@ -18,7 +18,7 @@ Module GeneralModule
     Function setconnection() As Boolean
         Try
             If con = String.Empty Then
-                con = "Data Source=dbserver.example;Initial Catalog=File_Tracking;User ID=sa;Password=<password>;"
+                con = Configuration.ConfigurationManager.ConnectionStrings("File_Tracking").ConnectionString
             End If
             connection = New SqlConnection(con)
             connection.Open()

@@ -54,6 +54,9 @@ Public Class InwardEntry
                 adp.SelectCommand = command
                 dt1 = New DataTable
                 adp.Fill(dt1)
+                If connection.State = ConnectionState.Open Then
+                    connection.Close()
+                End If
                 ' If no open send-out row exists, the filecapture status has still changed and the
                 ' success message is still shown.
                 If dt1.Rows.Count > 0 Then
@@ -79,6 +82,7 @@ Public Class InwardEntry
                 MsgBox("The Filename is not available in the Outward Entry", MsgBoxStyle.OkOnly, "ErrMsg")
             End If
         Catch ex As Exception
+            connection.Close()
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "ErrMsg")
         End Try
     End Sub
@@ -121,6 +125,9 @@ Public Class InwardEntry
                     If dt1.Rows.Count > 0 Then
 
                     Else
+                        If connection.State = ConnectionState.Open Then
+                            connection.Close()
+                        End If
                         MsgBox("The Filename is not available in the Outward Entry", MsgBoxStyle.OkOnly, "ErrMsg")
                         Return
                     End If
@@ -151,6 +158,9 @@ Public Class InwardEntry
             adp.SelectCommand = command
             dt = New DataTable
             adp.Fill(dt)
+            If connection.State = ConnectionState.Open Then
+                connection.Close()
+            End If
             gv1.DataSource = Nothing
             gv1.Rows.Clear()
             gv1.Columns.Clear()

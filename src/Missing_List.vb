@@ -143,6 +143,8 @@ Public Class Missing_List
     End Sub
     Private Sub ExportToExcel(ByVal dtTemp As System.Data.DataTable, ByVal filepath As String)
 
+        ' The check and the save use the name Excel gives a bare name: Documents, default extension.
+        filepath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), filepath & ".xlsx")
         ' If the user declines to replace an existing file, nothing is exported.
         If File.Exists(filepath) = True Then
             Dim result As DialogResult = MessageBox.Show("Do you want to replace from the existing file?", "Export to Excel", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
@@ -162,40 +164,43 @@ Public Class Missing_List
         Dim dtRows As DataRow
         Dim Col As Integer = 0
         Dim Row As Integer = 0
-        With dtTemp
-            For Each dtColumns In .Columns
-                Col += 1
-                sheet.Cells(1, Col) = dtColumns.ColumnName
-            Next
-            ' Excel cells are 1-based and row 1 holds the headers, so data row n goes to sheet row
-            ' n + 1; the first data row lands on row 2.
-            For Each dtRows In .Rows
-                Row += 1
-                Col = 0
-
-
+        Try
+            With dtTemp
                 For Each dtColumns In .Columns
                     Col += 1
-                    sheet.Cells(Row + 1, Col) = dtRows(dtColumns.ColumnName)
+                    sheet.Cells(1, Col) = dtColumns.ColumnName
                 Next
-            Next
-        End With
-        sheet.Columns.AutoFit()
-        book.SaveAs(filepath)
+                ' Excel cells are 1-based and row 1 holds the headers, so data row n goes to sheet row
+                ' n + 1; the first data row lands on row 2.
+                For Each dtRows In .Rows
+                    Row += 1
+                    Col = 0
 
 
-        ' Each Excel object is released before its owner is closed or quit, and GC.Collect follows
-        ' so leftover references do not keep Excel running.
-        ReleaseObject(sheet)
+                    For Each dtColumns In .Columns
+                        Col += 1
+                        sheet.Cells(Row + 1, Col) = dtRows(dtColumns.ColumnName)
+                    Next
+                Next
+            End With
+            sheet.Columns.AutoFit()
+            book.SaveAs(filepath)
 
-        ' False closes without a save prompt, since the workbook was saved just above.
-        book.Close(False)
-        ReleaseObject(book)
 
-        app.Quit()
-        ReleaseObject(app)
+        Finally
+            ' Each Excel object is released before its owner is closed or quit, and GC.Collect follows
+            ' so leftover references do not keep Excel running.
+            ReleaseObject(sheet)
 
-        GC.Collect()
+            ' False closes without a save prompt, whether or not the save above got through.
+            book.Close(False)
+            ReleaseObject(book)
+
+            app.Quit()
+            ReleaseObject(app)
+
+            GC.Collect()
+        End Try
 
 
         MessageBox.Show("File Export Successfully to the Documents(My Documents) Folder!")

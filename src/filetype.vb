@@ -180,9 +180,9 @@ Public Class filetype
                 ' Checks for duplicates only within the unsaved list on screen.
                 If table.Rows.Count > 0 Then
                     For i = 0 To table.Rows.Count - 1
-                        ' The trimmed entry is compared but the untrimmed text is stored, so a
-                        ' repeat that differs only by spaces is not caught here.
-                        If txtfile.Text.Trim = table.Rows(i).Item("filename") Then
+                        ' Both sides are trimmed for the comparison, though the untrimmed text is
+                        ' stored, so a repeat that differs only by spaces is caught here.
+                        If txtfile.Text.Trim = table.Rows(i).Item("filename").ToString.Trim Then
                             Dim result As Integer
                             result = MsgBox("Duplicate Barcode. Do you want to continue?", vbYesNo, "ErrMsg")
                             If result = vbYes Then
@@ -250,6 +250,8 @@ Public Class filetype
     End Sub 'ReleaseObject
 
     Private Sub ExportToExcel(dtTemp As DataTable, filepath As String)
+        ' The check and the save use the name Excel gives a bare name: Documents, default extension.
+        filepath = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), filepath & ".xlsx")
         If System.IO.File.Exists(filepath) Then
             If MessageBox.Show("Do you want to replace from the existing file?", "Export to Excel", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 System.IO.File.Delete(filepath)
@@ -268,34 +270,37 @@ Public Class filetype
 
         Dim iColumn As Integer = 0
         Dim iRow As Integer = 0
-        With dtTemp
-            For Each dc As DataColumn In .Columns
-                iColumn += 1
-                ' Excel cells are 1-based, so the header goes in row 1.
-                xlWorkSheet.Cells(1, iColumn) = dc.ColumnName
-            Next
-            For Each dr As DataRow In .Rows
-                iRow += 1
-                iColumn = 0
+        Try
+            With dtTemp
                 For Each dc As DataColumn In .Columns
                     iColumn += 1
-                    ' Data starts in row 2, e.g. the first data row (iRow = 1) is written to row
-                    ' 2.
-                    xlWorkSheet.Cells(iRow + 1, iColumn) = dr.Item(dc.ColumnName)
+                    ' Excel cells are 1-based, so the header goes in row 1.
+                    xlWorkSheet.Cells(1, iColumn) = dc.ColumnName
                 Next
-            Next
-        End With
-        xlWorkSheet.Columns.AutoFit()
-        xlWorkBook.SaveAs(filepath)
-        ' The sheet is released before its workbook is closed, and the workbook before Excel
-        ' quits; GC.Collect then frees any remaining COM wrappers.
-        ReleaseObject(xlWorkSheet)
-        ' False closes the workbook without a save prompt.
-        xlWorkBook.Close(False)
-        ReleaseObject(xlWorkBook)
-        ExcelApp.Quit()
-        ReleaseObject(ExcelApp)
-        GC.Collect()
+                For Each dr As DataRow In .Rows
+                    iRow += 1
+                    iColumn = 0
+                    For Each dc As DataColumn In .Columns
+                        iColumn += 1
+                        ' Data starts in row 2, e.g. the first data row (iRow = 1) is written to row
+                        ' 2.
+                        xlWorkSheet.Cells(iRow + 1, iColumn) = dr.Item(dc.ColumnName)
+                    Next
+                Next
+            End With
+            xlWorkSheet.Columns.AutoFit()
+            xlWorkBook.SaveAs(filepath)
+        Finally
+            ' The sheet is released before its workbook is closed, and the workbook before Excel
+            ' quits; GC.Collect then frees any remaining COM wrappers.
+            ReleaseObject(xlWorkSheet)
+            ' False closes the workbook without a save prompt.
+            xlWorkBook.Close(False)
+            ReleaseObject(xlWorkBook)
+            ExcelApp.Quit()
+            ReleaseObject(ExcelApp)
+            GC.Collect()
+        End Try
         MessageBox.Show("File Export Successfully to the Documents(My Documents) Folder!")
 
     End Sub

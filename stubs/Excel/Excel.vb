@@ -19,16 +19,10 @@ Public Class Workbook
     Public ReadOnly Property ActiveSheet As Object = New Worksheet
 
     ''' <summary>
-    ''' A name without a folder goes to the user's Documents folder, and one without an extension
-    ''' gets ".csv". Each row up to the last filled one is a line, each column up to the last
-    ''' filled one a field.
+    ''' Each row up to the last filled one is a line, each column up to the last filled one a field.
     ''' </summary>
     Public Sub SaveAs(filename As Object)
         Dim path As String = CStr(filename)
-        If IO.Path.GetDirectoryName(path) = "" Then
-            path = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), path)
-        End If
-        If Not IO.Path.HasExtension(path) Then path &= ".csv"
         Dim cells As Dictionary(Of Tuple(Of Integer, Integer), Object) = CType(ActiveSheet, Worksheet).Cells.Values
         Dim lastRow As Integer = If(cells.Count = 0, 0, cells.Keys.Max(Function(k) k.Item1))
         Dim lastColumn As Integer = If(cells.Count = 0, 0, cells.Keys.Max(Function(k) k.Item2))

@@ -47,7 +47,10 @@ Public Class DatacaptureTests
                 Dim screen = Scan("BOX1", "110", "100")
                 Press(screen.txtfileend, Keys.Enter)
                 Type(screen.txtfile, "105")
-                Assert.Equal({"The EndBarcode Range is less than the Start range.", "The End Range is less than the Start range."}, Messages)
+                screen.txtfilestart.Text = ""
+                Press(screen.txtfileend, Keys.Enter)
+                Assert.Equal({"The EndBarcode Range is less than the Start range.", "The End Range is less than the Start range.",
+                              "Conversion from string """" to type 'Double' is not valid."}, Messages)
                 Assert.Equal(0, screen.txtfilecount.Text.Length)
             End Sub)
     End Sub
@@ -130,11 +133,30 @@ Public Class DatacaptureTests
                 Submit(Scan("MIDDLE", "100", "103", "100", "103"))
                 Submit(Scan("END", "100", "103", "100", "101"))
                 Submit(Scan("REPEAT", "100", "103", "100", "101", "101", "102", "103"))
+                Submit(Scan("DIGITS", "98", "101", "98", "99", "100", "101"))
+                Submit(Scan("PREFIX", "BX100", "BX103", "BX100", "BX102"))
                 Assert.Equal({"100", "101"}, Missing("START"))
                 Assert.Equal({"101", "102"}, Missing("MIDDLE"))
                 Assert.Equal({"102", "103"}, Missing("END"))
                 Assert.Empty(Missing("REPEAT"))
                 Assert.Equal(5, Query("select * from Filecapture where Batchname = 'REPEAT'").Rows.Count)
+                Assert.Empty(Missing("DIGITS"))
+                Assert.Equal({"101", "103"}, Missing("PREFIX"))
+                Assert.Equal(2, Query("select * from Filecapture where Batchname = 'PREFIX'").Rows.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub ASubmitThatFailsLeavesNoMissingNumbersForTheNextBox()
+        Run(Sub()
+                Dim screen = Scan("BOX1", "100", "103", "100", "102", "103")
+                screen.txtfileend.Text = "x"
+                Submit(screen)
+                Assert.Equal("Conversion from string """" to type 'Double' is not valid.", Messages.Last())
+                screen.btnrefresh.PerformClick()
+                Submit(Scan("BOX2", "200", "201", "200", "201"))
+                Assert.Empty(Query("select * from Missing_Files").Rows)
+                Assert.Equal(2, Query("select * from Filecapture").Rows.Count)
             End Sub)
     End Sub
 
@@ -147,6 +169,10 @@ Public Class DatacaptureTests
                 Assert.Empty(Shown(screen.gv1, "Filename"))
                 screen.chkcomplete.Checked = True
                 Assert.False(screen.btnsave.Enabled)
+                Type(screen.txtfile, "100")
+                Type(screen.txtfile, "101")
+                Assert.Equal({"100", "101"}, Shown(screen.gv1, "Filename"))
+                Assert.Empty(Messages)
             End Sub)
     End Sub
 End Class

@@ -89,6 +89,7 @@ Public Class OutwardInwardTests
                 Assert.Equal({"BOX1/RACK-A1"}, Shown(screen.gv1, "Batch Name", "Location Name"))
                 Type(screen.txtfilename, "101")
                 Assert.Equal({"The Filename is not available in the Outward Entry"}, Messages)
+                Assert.Equal(0, OpenConnections())
             End Sub)
     End Sub
 
@@ -106,6 +107,7 @@ Public Class OutwardInwardTests
                 Assert.Equal("I", entry("flag"))
                 Assert.False(IsDBNull(entry("in_date")))
                 Assert.Equal("", screen.txtfilename.Text)
+                Assert.Equal(0, OpenConnections())
             End Sub)
     End Sub
 

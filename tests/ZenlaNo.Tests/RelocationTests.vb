@@ -24,21 +24,26 @@ Public Class RelocationTests
                 Execute("insert into Missing_Files (batchname, Filename, Locationname) values ('BOX2', '202', 'RACK-B1')")
                 Type(screen.txtbatchname, "BOX2")
                 Assert.Equal({"202/RACK-B1"}, Shown(screen.gv2, "Filename", "Location Name"))
+                Execute("insert into Filecapture (Batchname, Filename, Locationname, status, File_startrange, File_endrange) values ('BOX3', '301', 'RACK-C1', 1, '301', '301')")
+                Type(screen.txtbatchname, "BOX3")
+                Assert.Empty(Shown(screen.gv2, "Filename"))
                 Type(screen.txtbatchname, "BOX9")
                 Assert.Empty(Shown(screen.gv1, "Filename"))
             End Sub)
     End Sub
 
     <Fact>
-    Sub ConfirmMarksEveryFileOfTheBoxRelocatedAfterAskingAboutADifferentCount()
+    Sub ConfirmMarksTheFilesInTheBoxRelocatedAfterAskingAboutADifferentCount()
         Run(Sub()
                 Dim screen = Box()
+                Execute("update Filecapture set status = 2 where Filename = '101'")
                 screen.txtnooffilesinbox.Text = "4"
                 screen.txtcomments.Text = "To rack C"
                 Answer(DialogResult.Yes)
                 screen.Button1.PerformClick()
                 Assert.Equal({"File Count Not Matching.Do you want to continue with the Relocation?"}, Messages)
-                Dim moved = Query("select status, relocatedby, Relocationcomments, Relocatedon from Filecapture")
+                Assert.Equal("5,2,5", Statuses())
+                Dim moved = Query("select status, relocatedby, Relocationcomments, Relocatedon from Filecapture where status = 5")
                 Assert.All(moved.Rows.Cast(Of DataRow), Sub(r)
                                                             Assert.Equal("5/0/To rack C", String.Join("/", r(0), r(1), r(2)))
                                                             Assert.False(IsDBNull(r(3)))
@@ -66,13 +71,15 @@ Public Class RelocationTests
                 screen.txtlast.Text = "102"
                 screen.Button1.PerformClick()
                 screen.txtlast.Text = "103"
+                screen.txtnooffilesinbox.Text = "99999999999"
+                screen.Button1.PerformClick()
                 Answer(DialogResult.No)
                 screen.txtnooffilesinbox.Text = "2"
                 screen.Button1.PerformClick()
                 screen.txtbatchname.Text = "BOX9"
                 screen.Button1.PerformClick()
                 Assert.Equal({"Enter the Batch Name", "Enter the Start Range", "Enter the End Range", "Enter the Number of Files in the Box",
-                              "First File Name Not Matching.", "Last Name Not Matching.",
+                              "First File Name Not Matching.", "Last Name Not Matching.", "Arithmetic operation resulted in an overflow.",
                               "File Count Not Matching.Do you want to continue with the Relocation?", "Batch Number Not Available."}, Messages)
                 Assert.Equal("1,1,1", Statuses())
             End Sub)

@@ -72,6 +72,12 @@ Friend Module Screens
         Press(control, Keys.Enter)
     End Sub
 
+    ''' <summary>The program's connections to the SQL Server stand-in that are still open.</summary>
+    Function OpenConnections() As Integer
+        Dim port = CInt(New SqlConnectionStringBuilder(con).DataSource.Split(","c)(1))
+        Return Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpConnections().Count(Function(c) c.RemoteEndPoint.Port = port AndAlso c.State = Net.NetworkInformation.TcpState.Established)
+    End Function
+
     ''' <summary>The grid's rows without the new-row placeholder, as text of the named columns.</summary>
     Function Shown(grid As DataGridView, ParamArray columns() As String) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(row) Not row.IsNewRow).Select(Function(row) String.Join("/", columns.Select(Function(c) row.Cells(c).Value))).ToArray()
