@@ -196,9 +196,9 @@ Public Class Filein_DataEntry
     End Sub
 
     Private Sub txtnooffilesinbox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtnooffilesinbox.KeyPress
-        ' 8 is Backspace and 48 to 57 are the digits 0 to 9; any other typed key is dropped.
-        If Asc(e.KeyChar) <> 8 Then
-            If Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57 Then
+        ' Only Backspace and the digits 0 to 9 get through; any other typed key is dropped.
+        If Asc(e.KeyChar) <> Keys.Back Then
+            If Asc(e.KeyChar) < Keys.D0 Or Asc(e.KeyChar) > Keys.D9 Then
                 e.Handled = True
             End If
         End If

@@ -85,8 +85,7 @@ Public Class filetype
                 End If
             End If
 
-            ' The value 1 is ConnectionState.Open.
-            If connection.State = 1 Then
+            If connection.State = ConnectionState.Open Then
                 connection.Close()
             End If
             Dim result As Integer
@@ -107,7 +106,7 @@ Public Class filetype
                     command.ExecuteNonQuery()
                 Next
                 command.Dispose()
-                If connection.State = 1 Then
+                If connection.State = ConnectionState.Open Then
                     connection.Close()
                 End If
                 MsgBox("Submitted Successfully!!", , "MSg")
@@ -174,7 +173,7 @@ Public Class filetype
                         Exit Sub
                     End If
                 End If
-                If connection.State = 1 Then
+                If connection.State = ConnectionState.Open Then
                     connection.Close()
                 End If
                 ' Checks for duplicates only within the unsaved list on screen.
