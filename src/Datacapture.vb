@@ -302,7 +302,7 @@ Public Class Datacapture
                     txtfile.Focus()
                     Exit Sub
                 End If
-                Dim numericString As String
+                Dim numericString_start As String
                 Dim barcode_start As String
                 Dim numericString_end As String
                 'if given file name is available in the missing list'
@@ -312,7 +312,7 @@ Public Class Datacapture
                 numericString_end = New String( _
                 (From c As Char In barcode_start Where Char.IsDigit(c)).ToArray)
                 Dim file_start As String = txtfilestart.Text
-                numericString = New String( _
+                numericString_start = New String( _
                 (From c As Char In file_start Where Char.IsDigit(c)).ToArray)
                 Dim filecheck As String
                 filecheck = txtfile.Text
@@ -321,11 +321,11 @@ Public Class Datacapture
 
                 ' Only digits count, so start "BX100" and end "BX150" compare as 100 and 150. A
                 ' range or barcode with no digits makes CDbl throw into the Catch below.
-                If CDbl(numericString_end) < CDbl(numericString) Then
+                If CDbl(numericString_end) < CDbl(numericString_start) Then
                     MsgBox("The End Range is less than the Start range.", , "ErrMsg")
                     txtfileend.Focus()
                     Exit Sub
-                ElseIf (CDbl(numericString_filecheck) > CDbl(numericString_end)) Or (CDbl(numericString_filecheck) < CDbl(numericString)) Then
+                ElseIf (CDbl(numericString_filecheck) > CDbl(numericString_end)) Or (CDbl(numericString_filecheck) < CDbl(numericString_start)) Then
                     Dim dt_missing As DataTable
                     strsql = ""
                     strsql = "select * from [Missing_Files] where filename=@filename and flag is null"
@@ -476,8 +476,8 @@ Public Class Datacapture
                 Exit Sub
             End If
         End If
-        Dim Export As Guid = New Guid("00024500-0000-0000-C000-000000000046")
-        Dim app As Excel.Application = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(Export)), Excel.Application)
+        Dim excelGuid As Guid = New Guid("00024500-0000-0000-C000-000000000046")
+        Dim app As Excel.Application = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(excelGuid)), Excel.Application)
         Dim book As Excel.Workbook
         Dim sheet As Excel.Worksheet
 

@@ -19,7 +19,7 @@ Public Class Filein_DataEntry
         Return IIf(x > y, x, y)
     End Function
 
-    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gv1.CellContentClick
+    Private Sub gv1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gv1.CellContentClick
 
     End Sub
 

@@ -17,11 +17,11 @@ Public Class Outward_Entry
     Public Function Higher(ByRef x, ByRef y)
         Return IIf(x > y, x, y)
     End Function
-    Private Sub TextBox1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtfilename.KeyPress
+    Private Sub txtfilename_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtfilename.KeyPress
 
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtfilename.TextChanged
+    Private Sub txtfilename_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtfilename.TextChanged
 
     End Sub
     ''' <summary>

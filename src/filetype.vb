@@ -32,9 +32,9 @@ Public Class filetype
             command = New SqlCommand(strsql, connection)
             command.Parameters.AddWithValue("@box_barcode", txtbatch.Text)
             adp.SelectCommand = command
-            Dim ds As New DataTable
-            adp.Fill(ds)
-            ddlloc.DataSource = ds
+            Dim dt As New DataTable
+            adp.Fill(dt)
+            ddlloc.DataSource = dt
             ddlloc.DisplayMember = "location_barcode"
             ' The location barcode is both shown and used as the value, so ddlloc.Text is what
             ' gets saved.
