@@ -120,7 +120,6 @@ Public Class Datacapture
                     ' The grid shows the scans ordered by the number their digits make, so "99"
                     ' comes before "100", and the gap pass sees them in that order.
                     gv1.DataSource = table.Select().OrderBy(Function(r) CDbl(New String((From c As Char In r("filename").ToString Where Char.IsDigit(c)).ToArray))).CopyToDataTable()
-                    Dim fileend As String = ""
                     ' Only the digits of the range and of each barcode count, as on each scan.
                     Dim numericString_start As String = New String( _
                     (From c As Char In txtfilestart.Text Where Char.IsDigit(c)).ToArray)
@@ -138,9 +137,7 @@ Public Class Datacapture
                         If K = 0 Then
                             If numericString_start <> numericString1 Then
                                 Missing_table.Rows.Add(txtfilestart.Text, ddlloc.Text, txtbatch.Text)
-                                Dim last_file As String = ""
-                                last_file = numericString1
-                                For s As Double = CDbl(numericString_start) To CDbl(last_file) - 2
+                                For s As Double = CDbl(numericString_start) To CDbl(numericString1) - 2
                                     filstart1 = filstart1 + 1
                                     Missing_table.Rows.Add(filstart1, ddlloc.Text, txtbatch.Text)
                                 Next
@@ -154,9 +151,7 @@ Public Class Datacapture
                             filstart1 = numericString_prev + 1
                             If numericString1 <> numericString_prev + 1 Then
                                 Missing_table.Rows.Add(numericString_prev + 1, ddlloc.Text, txtbatch.Text)
-                                Dim last_file As String = ""
-                                last_file = numericString1
-                                For s As Double = numericString_prev + 1 To CDbl(last_file) - 2
+                                For s As Double = numericString_prev + 1 To CDbl(numericString1) - 2
                                     filstart1 = filstart1 + 1
                                     Missing_table.Rows.Add(filstart1, ddlloc.Text, txtbatch.Text)
                                 Next
@@ -174,8 +169,6 @@ Public Class Datacapture
                         Dim fileend1 As String = numericString_last + 1
                         If CDbl(numericString_end) <> CDbl(numericString_last) Then
                             Missing_table.Rows.Add(numericString_last + 1, ddlloc.Text, txtbatch.Text)
-                            Dim last_file1 As String = ""
-                            last_file1 = numericString_last + 1
                             For s As Double = numericString_last + 1 To CDbl(numericString_end) - 1
                                 fileend1 = fileend1 + 1
                                 Missing_table.Rows.Add(fileend1, ddlloc.Text, txtbatch.Text)
@@ -303,21 +296,16 @@ Public Class Datacapture
                     Exit Sub
                 End If
                 Dim numericString_start As String
-                Dim barcode_start As String
                 Dim numericString_end As String
                 'if given file name is available in the missing list'
                 'Bypass the validation of file in rage in case the file available in missing File list
                 'verify start and End range
-                barcode_start = txtfileend.Text
                 numericString_end = New String( _
-                (From c As Char In barcode_start Where Char.IsDigit(c)).ToArray)
-                Dim file_start As String = txtfilestart.Text
+                (From c As Char In txtfileend.Text Where Char.IsDigit(c)).ToArray)
                 numericString_start = New String( _
-                (From c As Char In file_start Where Char.IsDigit(c)).ToArray)
-                Dim filecheck As String
-                filecheck = txtfile.Text
+                (From c As Char In txtfilestart.Text Where Char.IsDigit(c)).ToArray)
                 Dim numericString_filecheck As String = New String( _
-                (From c As Char In filecheck Where Char.IsDigit(c)).ToArray)
+                (From c As Char In txtfile.Text Where Char.IsDigit(c)).ToArray)
 
                 ' Only digits count, so start "BX100" and end "BX150" compare as 100 and 150. A
                 ' range or barcode with no digits makes CDbl throw into the Catch below.
@@ -575,19 +563,11 @@ Public Class Datacapture
             ' it back. A blank or digit-free range makes CDbl throw, and the Catch shows the
             ' message.
             txtfile.Focus()
-            Dim barcode_start As String
             Dim numericString_end As String
-            Dim numericString_filecheck As String
-            Dim filecheck As String
-            barcode_start = txtfileend.Text
             numericString_end = New String( _
-            (From c As Char In barcode_start Where Char.IsDigit(c)).ToArray)
-            Dim file_start As String = txtfilestart.Text
+            (From c As Char In txtfileend.Text Where Char.IsDigit(c)).ToArray)
             Dim numericString_start As String = New String( _
-            (From c As Char In file_start Where Char.IsDigit(c)).ToArray)
-            filecheck = txtfile.Text
-            numericString_filecheck = New String( _
-            (From c As Char In filecheck Where Char.IsDigit(c)).ToArray)
+            (From c As Char In txtfilestart.Text Where Char.IsDigit(c)).ToArray)
             Try
                 If CDbl(numericString_end) < CDbl(numericString_start) Then
                     MsgBox("The EndBarcode Range is less than the Start range.", , "ErrMsg")
